@@ -1,0 +1,6 @@
+Enum enCommandType As Integer
+    INIT
+    MODIFY
+    SAVE
+    CANCEL
+End Enum

@@ -1,0 +1,29 @@
+Public Class userExist
+    Inherits System.Web.UI.Page
+    Protected WithEvents HyperLink1 As System.Web.UI.WebControls.HyperLink
+    Protected WithEvents Label1 As System.Web.UI.WebControls.Label
+
+#Region " Web Form Designer Generated Code "
+
+    'This call is required by the Web Form Designer.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+
+    End Sub
+
+    'NOTE: The following procedure is required by the Web Form Designer
+    'Do not modify it using the code editor.
+    Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Init
+        'CODEGEN: This method call is required by the Web Form Designer
+        'Do not modify it using the code editor.
+        InitializeComponent()
+    End Sub
+
+#End Region
+
+    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        'Put user code to initialize the page here
+    End Sub
+
+    Protected WithEvents Label2 As System.Web.UI.WebControls.Label
+
+End Class
