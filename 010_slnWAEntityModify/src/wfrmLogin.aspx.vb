@@ -44,7 +44,7 @@ Public Class wfrmLogin
         strLoginID = txtLoginID.Text.Trim
         strPassword = txtPassword.Text.Trim
 
-        enAuthStatus = objAuthSvr.fncAuthenticateUser(strLoginID, strPassword)
+        enAuthStatus = CType(objAuthSvr.fncAuthenticateUser(strLoginID, strPassword), localhost.enAuthStatusType)
 
         Select Case enAuthStatus
             Case slnWAEntityModify.localhost.enAuthStatusType.enSuccess
