@@ -4,4 +4,5 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 dotnet build Enterprise.slnx
+bash scripts/start-services.sh
 dotnet test Enterprise.slnx --no-build

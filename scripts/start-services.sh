@@ -1,0 +1,14 @@
+#!/bin/bash
+# Starts what the programs and the tests need: the code's host names on this machine, Kerberos
+# sign-in, and the SQL Server stand-in (data in .sqldata/).
+set -euo pipefail
+cd "$(dirname "$0")/.."
+grep -q "dbhost.example" /etc/hosts || echo "127.0.0.1 web-server WEB-SERVER dbhost.example REMOTE-SERVER DEVBOX-01" >> /etc/hosts
+bash scripts/kerberos.sh
+listening() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+if ! listening 1433; then
+  exe=stubs/SqlServer/bin/Debug/net48/SqlServer.exe
+  [ -f $exe ] || dotnet build stubs/SqlServer/SqlServer.csproj >/dev/null
+  nohup mono $exe .sqldata database > .sqldata.log 2>&1 &
+  for i in $(seq 50); do listening 1433 && break; sleep 0.2; done
+fi
