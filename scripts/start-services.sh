@@ -1,10 +1,11 @@
 #!/bin/bash
 # Starts what the programs and the tests need: the code's host names on this machine, Kerberos
-# sign-in, and the SQL Server stand-in (data in .sqldata/).
+# sign-in, the browser stand-in, and the SQL Server stand-in (data in .sqldata/).
 set -euo pipefail
 cd "$(dirname "$0")/.."
 grep -q "dbhost.example" /etc/hosts || echo "127.0.0.1 web-server WEB-SERVER dbhost.example REMOTE-SERVER DEVBOX-01" >> /etc/hosts
 bash scripts/kerberos.sh
+for name in xdg-open IExplore.exe; do ln -sf "$PWD/stubs/Browser/browser" "/usr/local/bin/$name"; done
 listening() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 if ! listening 1433; then
   exe=stubs/SqlServer/bin/Debug/net48/SqlServer.exe

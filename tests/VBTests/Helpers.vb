@@ -26,18 +26,23 @@ Module Helpers
         Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
-    'Runs the action, answering each message box it shows; gives back the boxes' texts.
-    Public Function Dialogs(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
+    'Runs the action, answering each message box or input box it shows (typing the response into an
+    'input box); gives back the boxes' texts.
+    Public Function Dialogs(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal response As String = Nothing) As List(Of String)
         Dim shown As New List(Of String)
         Dim timer As New Timer()
         timer.Interval = 50
         AddHandler timer.Tick, Sub()
                                    Dim boxes As New List(Of Form)
                                    For Each f As Form In Application.OpenForms
-                                       If f.GetType().Name = "MessageBoxForm" Then boxes.Add(f)
+                                       If f.Modal Then boxes.Add(f)
                                    Next
                                    For Each f As Form In boxes
-                                       shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                       Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                       shown.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
+                                       For Each c As Control In f.Controls
+                                           If response IsNot Nothing AndAlso TypeOf c Is TextBox Then c.Text = response
+                                       Next
                                        f.DialogResult = answer
                                    Next
                                End Sub
