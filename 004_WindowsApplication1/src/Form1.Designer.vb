@@ -11,7 +11,8 @@ Partial Class Form1
 
     <STAThread()> _
     Public Shared Sub Main()
-        System.Threading.Thread.CurrentThread.ApartmentState = System.Threading.ApartmentState.STA
+        'Mono starts Main in STA already and refuses to set the state of a running thread
+        If System.Threading.Thread.CurrentThread.ApartmentState <> System.Threading.ApartmentState.STA Then System.Threading.Thread.CurrentThread.ApartmentState = System.Threading.ApartmentState.STA
         System.Windows.Forms.Application.Run(New Form1)
     End Sub 'Main
 

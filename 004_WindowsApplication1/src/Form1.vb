@@ -1,5 +1,6 @@
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.Data.SqlClient
+Imports System.Text.RegularExpressions
 
 Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -78,6 +79,56 @@ Public Class Form1
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         Application.Exit()
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If TextBox1.Text = "" Then
+            ErrorProvider1.SetError(TextBox1, "Please enter the text to find")
+            Exit Sub
+        End If
+        If TextBox2.Text = "" Then
+            ErrorProvider1.SetError(TextBox2, "Please enter the text to replace it with")
+            Exit Sub
+        End If
+        If Not RepAll.Checked And Not PromptBefRepl.Checked Then
+            ErrorProvider1.SetError(GroupBox3, "Please choose Replace All or Prompt Before Replacing")
+            Exit Sub
+        End If
+
+        Dim strPattern As String = Regex.Escape(TextBox1.Text)
+        If CheckBox2.Checked Then strPattern = "\b" & strPattern & "\b"
+        Dim optMatch As RegexOptions = RegexOptions.None
+        If Not CheckBox1.Checked Then optMatch = RegexOptions.IgnoreCase
+
+        'ctrval counts the files changed, ctrval2 the replacements made
+        ctrval = 0
+        ctrval2 = 0
+        ProgressBar.Maximum = FileListBox1.Items.Count
+        ProgressBar.Value = 0
+        ProgressBar.Visible = True
+        Label4.Visible = True
+        For Each strFile As String In FileListBox1.Items
+            Dim strPath As String = System.IO.Path.Combine(FileListBox1.Path, strFile)
+            Dim strText As String = System.IO.File.ReadAllText(strPath)
+            Dim intFound As Integer = Regex.Matches(strText, strPattern, optMatch).Count
+            If intFound > 0 AndAlso (RepAll.Checked OrElse MessageBox.Show("Replace " & intFound & " occurrence(s) of """ & TextBox1.Text & """ in " & strFile & "?", "Find And Replace", MessageBoxButtons.YesNo) = DialogResult.Yes) Then
+                System.IO.File.WriteAllText(strPath, Regex.Replace(strText, strPattern, TextBox2.Text.Replace("$", "$$"), optMatch))
+                ctrval += 1
+                ctrval2 += intFound
+            End If
+            ProgressBar.Value += 1
+            Label4.Text = "Replaced " & ctrval2 & " in " & ctrval & " file(s)"
+            Label4.Refresh()
+        Next
+
+        'Store the processor and memory use of this run
+        Dim tblPerformance As New DataTable("PerformanceMonitor")
+        tblPerformance.Columns.Add("ProcessorTime", GetType(Decimal))
+        tblPerformance.Columns.Add("MemoryUsage", GetType(Decimal))
+        tblPerformance.Rows.Add(New Object() {CDec(PerformanceCounter1.NextValue()), CDec(PerformanceCounter2.NextValue())})
+        SqlDataAdapter1.Update(tblPerformance)
+
+        Button2.Visible = True
     End Sub
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click

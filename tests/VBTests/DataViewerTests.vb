@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports prjDataViewer
 
 Public Class DataViewerTests
@@ -41,17 +40,10 @@ Public Class DataViewerTests
     Public Sub OpenHtmlViewOpensTheReportInTheBrowser()
         Dim file As String = Path.GetTempFileName()
         IO.File.WriteAllText(file, Data)
-        Dim log As String = Path.GetTempFileName()
-        Environment.SetEnvironmentVariable("BROWSER_LOG", log)
         Using form As New clsfrmDataViewer
             OpenReport(form, file)
             Dim link As LinkLabel = Find(Of LinkLabel)(form, "llblOpenHTMView")
-            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
-            For i As Integer = 1 To 50
-                If IO.File.ReadAllText(log) <> "" Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
-            Assert.Equal(Path.Combine(Application.StartupPath, "rptTitleIDByAuthor.html"), IO.File.ReadAllText(log).Trim())
+            Assert.Equal(Path.Combine(Application.StartupPath, "rptTitleIDByAuthor.html"), Browsed(Sub() Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))))
         End Using
     End Sub
 

@@ -26,6 +26,16 @@ Module Helpers
         Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
+    'A Friend member of a form, such as a WithEvents component.
+    Public Function Member(Of T)(ByVal form As Object, ByVal name As String) As T
+        Return CType(form.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form, Nothing), T)
+    End Function
+
+    'Raises a control's protected On... event method, as a user's click would.
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {args})
+    End Sub
+
     'Runs the action, answering each message box or input box it shows (typing the response into an
     'input box); gives back the boxes' texts.
     Public Function Dialogs(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal response As String = Nothing) As List(Of String)
@@ -53,6 +63,18 @@ Module Helpers
             timer.Dispose()
         End Try
         Return shown
+    End Function
+
+    'Runs the action and gives back what it asked the browser stand-in to open.
+    Public Function Browsed(ByVal action As Action) As String
+        Dim log As String = IO.Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("BROWSER_LOG", log)
+        action()
+        For i As Integer = 1 To 50
+            If IO.File.ReadAllText(log) <> "" Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return IO.File.ReadAllText(log).Trim()
     End Function
 
 End Module
