@@ -13,3 +13,14 @@ if ! listening 1433; then
   nohup mono $exe .sqldata database > .sqldata.log 2>&1 &
   for i in $(seq 50); do listening 1433 && break; sleep 0.2; done
 fi
+# The web host: nginx on port 80 in front of fastcgi-mono-server4, from .webhost/ as working folder.
+if ! listening 9000; then
+  mkdir -p .webhost
+  apps="/slnAuthenticationService:$PWD/008_slnAuthenticationService/src,/slnWAEntityModify:$PWD/010_slnWAEntityModify/src"
+  apps="$apps,/Validation:$PWD/011_Validation/src,/MobileHoroscope:$PWD/006_MobileHoroscope/src"
+  (cd .webhost && MONO_IOMAP=all nohup fastcgi-mono-server4 --applications="$apps" --socket=tcp:127.0.0.1:9000 > ../.webhost.log 2>&1 &)
+  for i in $(seq 50); do listening 9000 && break; sleep 0.2; done
+fi
+rm -f /etc/nginx/sites-enabled/default
+ln -sf "$PWD/web/nginx.conf" /etc/nginx/sites-enabled/enterprise
+if pgrep -x nginx >/dev/null; then nginx -s reload; else nginx; fi
