@@ -9,4 +9,4 @@ if [ -z "${DISPLAY:-}" ]; then
   Xvfb :97 -screen 0 1024x768x24 >/dev/null 2>&1 &
   export DISPLAY=:97
 fi
-dotnet test Enterprise.slnx --no-build
+dotnet test Enterprise.slnx --no-build -m:1
