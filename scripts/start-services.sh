@@ -13,9 +13,11 @@ if ! listening 1433; then
   nohup mono $exe .sqldata database > .sqldata.log 2>&1 &
   for i in $(seq 50); do listening 1433 && break; sleep 0.2; done
 fi
-# The web host: nginx on port 80 in front of fastcgi-mono-server4, from .webhost/ as working folder.
+# The web host: nginx on port 80 in front of fastcgi-mono-server4, from .webhost/ as working folder,
+# where 006's C:\\Horoscope.xml is C:/Horoscope.xml under MONO_IOMAP=all.
 if ! listening 9000; then
-  mkdir -p .webhost
+  mkdir -p ".webhost/C:"
+  ln -sf "$PWD/006_MobileHoroscope/src/Horoscope.xml" ".webhost/C:/Horoscope.xml"
   apps="/slnAuthenticationService:$PWD/008_slnAuthenticationService/src,/slnWAEntityModify:$PWD/010_slnWAEntityModify/src"
   apps="$apps,/Validation:$PWD/011_Validation/src,/MobileHoroscope:$PWD/006_MobileHoroscope/src"
   (cd .webhost && MONO_IOMAP=all nohup fastcgi-mono-server4 --applications="$apps" --socket=tcp:127.0.0.1:9000 > ../.webhost.log 2>&1 &)
