@@ -21,8 +21,8 @@ CONF
 fi
 pgrep -x krb5kdc >/dev/null || krb5kdc
 for host in localhost web-server remote-server devbox-01 dbhost.example; do
-  for port in 1433 vste; do
-    kadmin.local -q "addprinc -randkey MSSQLSvc/$host:$port@$realm" >/dev/null 2>&1 || true
+  for name in "$host" "$host:1433" "$host:vste"; do
+    kadmin.local -q "addprinc -randkey MSSQLSvc/$name@$realm" >/dev/null 2>&1 || true
   done
 done
 user=$(id -un)
