@@ -3,7 +3,7 @@
 // sp_executesql with typed parameters, result sets, row counts, errors) and answers SQL Browser
 // requests on UDP 1434 for the instance VSTE. The SQL runs as it stands on SQLite
 // (Mono.Data.Sqlite), one database file per catalog; a new catalog is made from
-// database/<catalog>.sql of the main code.
+// database/<catalog>.sql of the main code, each one that has a schema there when the stand-in starts.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -26,6 +26,8 @@ namespace SqlServerStandIn
             dataDir = args.Length > 0 ? args[0] : "sqldata";
             schemaDir = args.Length > 1 ? args[1] : "database";
             Directory.CreateDirectory(dataDir);
+            foreach (string schema in Directory.GetFiles(schemaDir, "*.sql"))
+                OpenCatalog(Path.GetFileNameWithoutExtension(schema)).Dispose();
             new Thread(Browser) { IsBackground = true }.Start();
             var listener = new TcpListener(IPAddress.Loopback, 1433);
             listener.Start();
