@@ -14,6 +14,10 @@ Public Class Form1
     End Sub
 #End Region
 
+    Private Sub DriveListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DriveListBox1.SelectedIndexChanged
+        DirListBox1.Path = DriveListBox1.Drive
+    End Sub
+
     Private Sub DirListBox1_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DirListBox1.Change
         ' FileListBox1 only lists files matching its "*.doc" pattern, so a folder holding only
         ' other file types also counts as empty here.

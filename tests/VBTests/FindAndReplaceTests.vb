@@ -48,6 +48,13 @@ Public Class FindAndReplaceTests
             Find(Of DirListBox)(form, "DirListBox1").Path = Folder("a.doc", "x", "b.doc", "y", "c.txt", "z")
             Assert.Equal({"a.doc", "b.doc"}, Find(Of FileListBox)(form, "FileListBox1").Items.Cast(Of String)())
             Assert.Equal("", ErrorOn(form, "GroupBox1"))
+
+            'This machine lists one drive: another entry stands for a second drive.
+            Dim drives As DriveListBox = Find(Of DriveListBox)(form, "DriveListBox1")
+            Dim otherDrive As String = Folder("d.doc", "x")
+            drives.SelectedIndex = drives.Items.Add(otherDrive)
+            Assert.Equal(otherDrive, Find(Of DirListBox)(form, "DirListBox1").Path)
+            Assert.Equal({"d.doc"}, Find(Of FileListBox)(form, "FileListBox1").Items.Cast(Of String)())
             Find(Of Button)(form, "NextButton").PerformClick()
             Assert.Equal(1, tabs.SelectedIndex)
         End Using
