@@ -41,6 +41,9 @@ Public Class wfrmAuthorModify
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        'Only a session that logged in through wfrmLogin may see or edit the authors
+        If Session("s_strLoginID") Is Nothing Then Response.Redirect("wfrmLogin.aspx")
+
         If Not IsPostBack Then
 
 

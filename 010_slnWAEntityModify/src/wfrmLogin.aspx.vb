@@ -49,6 +49,7 @@ Public Class wfrmLogin
         Select Case enAuthStatus
             Case slnWAEntityModify.localhost.enAuthStatusType.enSuccess
                 Me.lblMessage.Text = "Login Successful"
+                Me.Session("s_strLoginID") = strLoginID
 
                 'Redirect to the appropriate page
                 Dim strEntity As String

@@ -77,6 +77,9 @@ Public Class EntityModifyTests
         Assert.EndsWith("/wfrmLogin.aspx", browser.Url.ToString())
         browser.Open(Site & "wfrmAuthorModify.aspx", Site & "WebForm1.aspx")
         Assert.EndsWith("/wfrmLogin.aspx", browser.Url.ToString())
+        'A referrer naming wfrmLogin is not a login.
+        browser.Open(Site & "wfrmAuthorModify.aspx", Site & "wfrmLogin.aspx")
+        Assert.EndsWith("/wfrmLogin.aspx", browser.Url.ToString())
     End Sub
 
 End Class
