@@ -121,7 +121,7 @@ Partial Public Class frmAuthorModify
     Private Sub initializeDataSetAndCombo()
 
         strConnectionString = _
-                "Provider=SQLOLEDB.1;Data Source=web-server;USER ID=sa;pwd=;Initial Catalog=Pubs"
+                System.Configuration.ConfigurationSettings.AppSettings("AuthorModifyConnectionString")
 
         instDataSet = New DataSet
 

@@ -15,11 +15,7 @@ Partial Public Class frmTitleByAuthor
         Dim MinsRow As DataRow, childRow As DataRow, lvitem() As String, lvitem1() As String, minsRows() As DataRow
 
         lvReport.Items.Clear()
-        strConnectTitle = "Provider=SQLOLEDB.1" + _
-                           ";Data Source=dbhost.example" + _
-                           ";USER ID=sa" + _
-                           ";pwd=" + _
-                           ";Initial Catalog=Pubs"
+        strConnectTitle = System.Configuration.ConfigurationSettings.AppSettings("TitleByAuthorConnectionString")
 
         ' A new DataSet on each call keeps repeated Fills from adding duplicate rows.
         instDataSet = New System.Data.DataSet

@@ -41,7 +41,7 @@ namespace slnAuthenticationService
 		public int fncAuthenticateUser(string strLoginID, string strPassword)
 		{
 			#region Connection Strings
-			strConnectionString = "Provider=SQLOLEDB.1;Data Source=WEB-SERVER;USER ID=sa;pwd=;Initial Catalog=Pubs";
+			strConnectionString = System.Configuration.ConfigurationSettings.AppSettings["PubsConnectionString"];
 			#endregion
 
 			instOleDBConnection = new System.Data.OleDb.OleDbConnection(strConnectionString);

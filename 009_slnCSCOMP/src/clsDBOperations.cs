@@ -9,7 +9,7 @@ namespace slnCS_COMP
 {
 	public class clsDBOperations
 	{
-		private string m_strConnectionString = "Provider=SQLOLEDB.1;Data Source=web-server;USER ID=sa;pwd=;Initial Catalog=Pubs" ;
+		private string m_strConnectionString = System.Configuration.ConfigurationSettings.AppSettings ["PubsConnectionString"] ;
 
 		// default constructor
 		public clsDBOperations ()

@@ -44,7 +44,7 @@ Public Class WebForm1
         Dim instOleDBCommand As System.Data.OleDb.OleDbCommand
 
         'Connection string
-        strConnectionString = "Provider=SQLOLEDB.1;Data Source=WEB-SERVER;USER ID=sa;pwd=;Initial Catalog=Pubs"
+        strConnectionString = System.Configuration.ConfigurationSettings.AppSettings("PubsConnectionString")
 
         'building connection object
         instOleDBConnection = New System.Data.OleDb.OleDbConnection(strConnectionString)

@@ -115,7 +115,7 @@ Public Class wfrmAuthorModify
 
 
         'Connection string
-        strConnectionString = "Provider=SQLOLEDB.1;Data Source=web-server;USER ID=sa;pwd=;Initial Catalog=Pubs"
+        strConnectionString = System.Configuration.ConfigurationSettings.AppSettings("PubsConnectionString")
 
         'instantiating datatset
         instDataSet = New System.Data.DataSet()
