@@ -75,9 +75,6 @@ Public Class Form1
         Else
             'Allow to go to the next step
             ErrorProvider1.SetError(GroupBox1, "")
-            ' With files listed, any tab click lands on the Replace Options tab, even a click on
-            ' Location.
-            Tab1.SelectedIndex = 1
         End If
     End Sub
 

@@ -57,6 +57,10 @@ Public Class FindAndReplaceTests
             Assert.Equal({"d.doc"}, Find(Of FileListBox)(form, "FileListBox1").Items.Cast(Of String)())
             Find(Of Button)(form, "NextButton").PerformClick()
             Assert.Equal(1, tabs.SelectedIndex)
+            'A click on the Location tab selects it, then raises Click.
+            tabs.SelectedIndex = 0
+            Raise(tabs, "OnClick", EventArgs.Empty)
+            Assert.Equal(0, tabs.SelectedIndex)
         End Using
     End Sub
 
