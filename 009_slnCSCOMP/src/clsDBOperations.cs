@@ -38,10 +38,11 @@ namespace slnCS_COMP
 		/// </summary>
 		public bool GetAllAuthorIDs( ref string[] arrayAuthorIDs )
 		{
+			OleDbConnection connPubs = null ;
 			try
 			{
 				OleDbDataAdapter dataAdapter = new OleDbDataAdapter () ;
-				OleDbConnection connPubs = new OleDbConnection (m_strConnectionString) ;
+				connPubs = new OleDbConnection (m_strConnectionString) ;
 
 				connPubs.Open () ;
 
@@ -75,6 +76,7 @@ namespace slnCS_COMP
 			}
 			catch
 			{
+				if (connPubs != null) connPubs.Close () ;
 				return false ;
 			}
 		}
@@ -95,11 +97,12 @@ namespace slnCS_COMP
 			//	strPhone		- ref
 			//	nContract		- ref
 		
+			OleDbConnection connPubs = null ;
 			try
 			{
 				// Querying the database
 				OleDbDataAdapter dataAdapter = new OleDbDataAdapter () ;
-				OleDbConnection connPubs = new OleDbConnection (m_strConnectionString) ;
+				connPubs = new OleDbConnection (m_strConnectionString) ;
 
 				connPubs.Open () ;
 
@@ -143,6 +146,7 @@ namespace slnCS_COMP
 			}
 			catch
 			{
+				if (connPubs != null) connPubs.Close () ;
 				return false ;
 			}
 		}
@@ -153,11 +157,12 @@ namespace slnCS_COMP
 		/// </summary>
 		public bool AddAuthor( string strAuthorID, string strLName, string strFName, string strAddress, string strCity, string strState, string strZip, string strPhone, int nContract )
 		{
+			OleDbConnection connPubs = null ;
 			try
 			{
 				// Querying the database
 				OleDbDataAdapter dataAdapter = new OleDbDataAdapter () ;
-				OleDbConnection connPubs = new OleDbConnection (m_strConnectionString) ;
+				connPubs = new OleDbConnection (m_strConnectionString) ;
 
 				connPubs.Open () ;
 
@@ -188,17 +193,19 @@ namespace slnCS_COMP
 			}
 			catch
 			{
+				if (connPubs != null) connPubs.Close () ;
 				return false ;
 			}
 		}
 		
 		public bool UpdateAuthor( string strAuthorID, string strLName, string strFName, string strAddress, string strCity, string strState, string strZip, string strPhone, int nContract)
 		{
+			OleDbConnection connPubs = null ;
 			try
 			{
 				// Querying the database
 				OleDbDataAdapter dataAdapter = new OleDbDataAdapter () ;
-				OleDbConnection connPubs = new OleDbConnection (m_strConnectionString) ;
+				connPubs = new OleDbConnection (m_strConnectionString) ;
 
 				connPubs.Open () ;
 
@@ -233,6 +240,7 @@ namespace slnCS_COMP
 			}
 			catch
 			{
+				if (connPubs != null) connPubs.Close () ;
 				return false ;
 			}
 		}

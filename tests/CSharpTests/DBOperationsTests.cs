@@ -62,5 +62,10 @@ public class DBOperationsTests
         Assert.False(db.UpdateAuthor("901-01-0005", "White", "Johnson", "a", "b", "CA", "1", "2", 0));
         Assert.True(Query(id, out string[] fields, out _));
         Assert.Equal("Green", fields[0]);
+
+        // A failed call closes its connection: with a pool of one, the next call still gets one.
+        var single = new clsDBOperations(db.ConnectionString + ";Max Pool Size=1;Connect Timeout=2");
+        Assert.False(single.AddAuthor(id, "White", "Johnson", "a", "b", "CA", "1", "2", 0));
+        Assert.True(single.UpdateAuthor(id, "Green", "Marjorie", "a", "b", "CA", "1", "2", 1));
     }
 }
