@@ -21,10 +21,17 @@ Public Class EntityModifyTests
 
     <Fact>
     Public Sub AuthenticationServiceAnswersOverSoap()
-        Dim service As New localhost.CAuthenticationService
-        Assert.Equal(0, service.fncAuthenticateUser("clerk", "pa55"))
-        Assert.Equal(1, service.fncAuthenticateUser("nobody", "pa55"))
-        Assert.Equal(2, service.fncAuthenticateUser("clerk", "wrong"))
+        'The proxy works in a domain of its own: on Mono, System.Web's configuration takes over the
+        'domain that uses it, and this one's appSettings (read by 002's forms) would read empty.
+        Dim domain As AppDomain = AppDomain.CreateDomain("soap", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Try
+            Dim service = CType(domain.CreateInstanceAndUnwrap(GetType(localhost.CAuthenticationService).Assembly.FullName, GetType(localhost.CAuthenticationService).FullName), localhost.CAuthenticationService)
+            Assert.Equal(0, service.fncAuthenticateUser("clerk", "pa55"))
+            Assert.Equal(1, service.fncAuthenticateUser("nobody", "pa55"))
+            Assert.Equal(2, service.fncAuthenticateUser("clerk", "wrong"))
+        Finally
+            AppDomain.Unload(domain)
+        End Try
     End Sub
 
     <Fact>

@@ -1,10 +1,11 @@
 Imports System.IO
 Imports System.Net
 Imports System.Text.RegularExpressions
-Imports System.Web
 
 'A browser's visit to the pages that the web host serves: it keeps the cookies, and posts a page's
 'form back as a browser would (its enabled fields, the clicked button, the changed values).
+'It encodes with WebUtility: on Mono, System.Web's HttpUtility stops the test domain from reading
+'its appSettings, which the forms under test read.
 Public Class WebSession
     Private ReadOnly cookies As New CookieContainer
     Public Page As String
@@ -32,7 +33,7 @@ Public Class WebSession
         For i As Integer = 0 To fields.Length - 1 Step 2
             values(fields(i)) = fields(i + 1)
         Next
-        Dim body As String = String.Join("&", values.Select(Function(v) HttpUtility.UrlEncode(v.Key) & "=" & HttpUtility.UrlEncode(v.Value)))
+        Dim body As String = String.Join("&", values.Select(Function(v) WebUtility.UrlEncode(v.Key) & "=" & WebUtility.UrlEncode(v.Value)))
         Return Send(Url, body, Url.ToString())
     End Function
 
@@ -43,7 +44,7 @@ Public Class WebSession
 
     Private Shared Function Attribute(ByVal tag As String, ByVal name As String) As String
         Dim found As Match = Regex.Match(tag, "\s" & name & "=""([^""]*)""")
-        Return If(found.Success, HttpUtility.HtmlDecode(found.Groups(1).Value), Nothing)
+        Return If(found.Success, WebUtility.HtmlDecode(found.Groups(1).Value), Nothing)
     End Function
 
     Private Function Send(ByVal address As Uri, ByVal body As String, ByVal referer As String) As String
