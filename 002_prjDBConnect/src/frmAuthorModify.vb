@@ -104,6 +104,8 @@ Partial Public Class frmAuthorModify
             MsgBox("Record updated for Author ID: " & txtID.Text)
         Catch ex As Exception
             MsgBox("Error Occurred:" & Chr(10) & ex.ToString)
+        Finally
+            instOleDBConnection.Close()
         End Try
 
         ' The reload runs whether or not the update succeeded, so the list and boxes show what the

@@ -49,9 +49,10 @@ namespace slnAuthenticationService
 			OleDbCommand instOleDBCommand=new OleDbCommand(strAuthentication,instOleDBConnection);
 			instOleDBCommand.Parameters.Add("login_id",(object)strLoginID.Trim());
 			instOleDBConnection.Open();
-			OleDbDataReader instOleDBDataReader=instOleDBCommand.ExecuteReader();
+			OleDbDataReader instOleDBDataReader=null;
 			try
 			{
+				instOleDBDataReader=instOleDBCommand.ExecuteReader();
 				if(instOleDBDataReader.Read())
 				{
 					if(instOleDBDataReader.GetString(1).Trim()==strPassword.Trim())
@@ -64,7 +65,7 @@ namespace slnAuthenticationService
 			}
 			finally
 			{
-				instOleDBDataReader.Close();
+				if(instOleDBDataReader!=null) instOleDBDataReader.Close();
 				instOleDBConnection.Close();
 			}
 		}

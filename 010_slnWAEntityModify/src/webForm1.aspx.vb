@@ -62,10 +62,10 @@ Public Class WebForm1
         'opening connection
         instOleDBConnection.Open()
 
-        'work with data reader object
-        instDataReader = instOleDBCommand.ExecuteReader()
-
         Try
+
+            'work with data reader object
+            instDataReader = instOleDBCommand.ExecuteReader()
 
             'reading data
             If instDataReader.Read() Then
@@ -87,7 +87,7 @@ Public Class WebForm1
         Finally
 
             'closing datareader and connection
-            instDataReader.Close()
+            If Not instDataReader Is Nothing Then instDataReader.Close()
             instOleDBConnection.Close()
         End Try
 

@@ -47,8 +47,8 @@ Public Class wfrmAuthorModify
         If Not IsPostBack Then
 
 
-            initializeDataSetAndDDL()
             prcEnableControls(0) ' 0 = initialize page
+            initializeDataSetAndDDL()
             'Checking if page was reached via wfrmLogin
             If (Me.Request.UrlReferrer Is Nothing) Then
                 Response.Redirect("wfrmLogin.aspx")
@@ -267,6 +267,7 @@ Public Class wfrmAuthorModify
                 instOleDBCommand.Parameters.Add("au_ID", txtID.Text)
 
                 intNumRowsAffected = instOleDBCommand.ExecuteNonQuery()
+                instOleDBConnection.Close()
 
                 lblOut.Text = "Record updated for Author ID: " & txtID.Text
                 lblOut.Visible = True
@@ -277,6 +278,7 @@ Public Class wfrmAuthorModify
 
             Catch ex As System.Exception
 
+                If Not instOleDBConnection Is Nothing Then instOleDBConnection.Close()
                 lblOut.Text = "Error Occured:" & ControlChars.Lf & ex.Message.ToString()
                 lblOut.Visible = True
 

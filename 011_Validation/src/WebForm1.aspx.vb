@@ -78,6 +78,7 @@ Public Class WebForm1
 
         Catch ex As Exception
 
+            Me.SqlConnection1.Close()
             Response.Redirect("databaseExceptionPage.aspx")
 
         End Try

@@ -71,26 +71,29 @@ Public Class WebForm2
 
         Me.SqlConnectionreg.Open()
 
-        reader = sqlCommandSelectreg.ExecuteReader()
+        Try
+            reader = sqlCommandSelectreg.ExecuteReader()
 
-        If reader.Read Then
+            If reader.Read Then
+                reader.Close()
+                SqlConnectionreg.Close()
+                Response.Redirect("userExist.aspx")
+                Response.Redirect("databaseExceptionPage.aspx")
+
+            End If
+
+            With Me.SqlCommandreg
+                .Parameters("@userName").Value = textName.Text
+                .Parameters("@userPassword").Value = textPassword.Text
+                .Parameters("@userRole").Value = "user"
+                .Parameters("@userAddress").Value = textAddress.Text
+                .Parameters("@userEmailid").Value = textEmailid.Text
+            End With
             reader.Close()
-            SqlConnectionreg.Close()
-            Response.Redirect("userExist.aspx")
-            Response.Redirect("databaseExceptionPage.aspx")
-
-        End If
-
-        With Me.SqlCommandreg
-            .Parameters("@userName").Value = textName.Text
-            .Parameters("@userPassword").Value = textPassword.Text
-            .Parameters("@userRole").Value = "user"
-            .Parameters("@userAddress").Value = textAddress.Text
-            .Parameters("@userEmailid").Value = textEmailid.Text
-        End With
-        reader.Close()
-        Me.sqlCommandreg.ExecuteNonQuery()
-        Me.SqlConnectionreg.Close()
+            Me.sqlCommandreg.ExecuteNonQuery()
+        Finally
+            Me.SqlConnectionreg.Close()
+        End Try
         Response.Redirect("WebForm1.aspx")
     End Sub
 
