@@ -17,6 +17,6 @@ namespace VBIDE
 		/// Setting handled or CancelDefault through the refs is passed back to the caller.
 		/// </summary>
 		[DispId(1), MethodImpl(MethodImplOptions.InternalCall), PreserveSig]
-		void Click([In] [MarshalAs(UnmanagedType.IDispatch)] object CommandBarControl, [In] ref bool handled, [In] ref bool CancelDefault);
+		void Click([In] [MarshalAs(UnmanagedType.IDispatch)] object CommandBarControl, [In] [Out] ref bool handled, [In] [Out] ref bool CancelDefault);
 	}
 }
