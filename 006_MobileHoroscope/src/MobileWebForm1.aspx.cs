@@ -62,33 +62,41 @@ namespace MobileHoroscope
 			// A null resolver stops the reader from fetching external DTDs or entities named in
 			// the file.
 			reader.XmlResolver = null;
-			reader.MoveToContent();
-			while (reader.Read()) 
-			{ 
-				if(reader.HasAttributes)
-				{
-					// This compares only the first attribute, which is the sign. The second
-					// attribute is read as the date.
-					reader.MoveToNextAttribute();
-					// If nothing matches, lblHor and txtHor keep their earlier values, yet the
-					// horoscope form is still shown.
-					if(reader.Value==SelectionList1.Selection.Text)
+			lblHor.Text = "";
+			txtHor.Text = "";
+			try
+			{
+				reader.MoveToContent();
+				while (reader.Read()) 
+				{ 
+					if(reader.HasAttributes)
 					{
-						//Put zodiac sign and date of authorship to label
-						lblHor.Text = reader.Value + " (";
+						// This compares only the first attribute, which is the sign. The second
+						// attribute is read as the date.
 						reader.MoveToNextAttribute();
-						lblHor.Text = lblHor.Text + reader.Value + ")";
+						// If nothing matches, lblHor and txtHor stay empty, yet the horoscope form is
+						// still shown.
+						if(reader.Value==SelectionList1.Selection.Text)
+						{
+							//Put zodiac sign and date of authorship to label
+							lblHor.Text = reader.Value + " (";
+							reader.MoveToNextAttribute();
+							lblHor.Text = lblHor.Text + reader.Value + ")";
 					
-						//Get horoscope for given zodiac sign
-						reader.MoveToElement();
-						// ReadInnerXml advances the reader past this element. Every matching
-						// element overwrites the text, so the last match in the file is what
-						// shows.
-						txtHor.Text = reader.ReadInnerXml();
+							//Get horoscope for given zodiac sign
+							reader.MoveToElement();
+							// ReadInnerXml advances the reader past this element. Every matching
+							// element overwrites the text, so the last match in the file is what
+							// shows.
+							txtHor.Text = reader.ReadInnerXml();
+						}
 					}
 				}
 			}
-			reader.Close();
+			finally
+			{
+				reader.Close();
+			}
 			this.ActiveForm = frmHoroscope;
 		}
 
@@ -110,33 +118,41 @@ namespace MobileHoroscope
 			//Open and read xml
 			XmlTextReader reader = new XmlTextReader("C:\\Horoscope.xml");
 			reader.XmlResolver = null;
-			reader.MoveToContent();
-			while (reader.Read()) 
-			{ 
-				if(reader.HasAttributes)
-				{
-					// The first attribute is the sign and the second is the date, so two moves
-					// place the reader on the date attribute before comparing.
-					reader.MoveToNextAttribute();
-					reader.MoveToNextAttribute();
-					if(reader.Value==SelectionListByDate.Selection.Text)
+			lblHor.Text = "";
+			txtHor.Text = "";
+			try
+			{
+				reader.MoveToContent();
+				while (reader.Read()) 
+				{ 
+					if(reader.HasAttributes)
 					{
-						// Go back to the sign attribute so the label shows the sign and its date
-						// in the same order as the sign search does.
-						reader.MoveToFirstAttribute();
-						//Put zodiac sign and date of authorship to label
-						lblHor.Text = reader.Value + " (";
+						// The first attribute is the sign and the second is the date, so two moves
+						// place the reader on the date attribute before comparing.
 						reader.MoveToNextAttribute();
-						lblHor.Text = lblHor.Text + reader.Value + ")";
+						reader.MoveToNextAttribute();
+						if(reader.Value==SelectionListByDate.Selection.Text)
+						{
+							// Go back to the sign attribute so the label shows the sign and its date
+							// in the same order as the sign search does.
+							reader.MoveToFirstAttribute();
+							//Put zodiac sign and date of authorship to label
+							lblHor.Text = reader.Value + " (";
+							reader.MoveToNextAttribute();
+							lblHor.Text = lblHor.Text + reader.Value + ")";
 					
-						//Get horoscope for given zodiac sign
-						reader.MoveToElement();
-						txtHor.Text = reader.ReadInnerXml();
+							//Get horoscope for given zodiac sign
+							reader.MoveToElement();
+							txtHor.Text = reader.ReadInnerXml();
+						}
 					}
-				}
 				
+				}
 			}
-			reader.Close();
+			finally
+			{
+				reader.Close();
+			}
 		
 			this.ActiveForm = frmHoroscope;
 

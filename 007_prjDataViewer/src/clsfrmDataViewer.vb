@@ -80,9 +80,16 @@ Partial Public Class clsfrmDataViewer
             Exit Sub
         End Try
         xmlwriter = New XmlTextWriter("rptTitleIDByAuthor.html", System.Text.Encoding.UTF8)
-        xsltTransform.Transform(XMLDoc, Nothing, xmlwriter)
-        ' Closing flushes the report to disk before the link can open it.
-        xmlwriter.Close()
+        Try
+            xsltTransform.Transform(XMLDoc, Nothing, xmlwriter)
+        Catch ex As Exception
+            MsgBox("Error Occured:" + vbLf + ex.Message.ToString)
+            stbDataViewer.Panels(0).Text = "Ready..."
+            Exit Sub
+        Finally
+            ' Closing flushes the report to disk before the link can open it.
+            xmlwriter.Close()
+        End Try
         stbDataViewer.Panels(0).Text = "Rendering report data..."
         ' Columns are cleared too, so repeated runs do not add a second set.
         lvReports.Items.Clear()
@@ -121,7 +128,8 @@ Partial Public Class clsfrmDataViewer
         lblReportName.Text = "Report: Title IDs by Author"
         lblReportName.Visible = True
         llblOpenHTMView.Visible = True
-        llblOpenHTMView.Tag = Application.StartupPath & "\rptTitleIDByAuthor.html"
+        ' The report was written to the current directory, where the stylesheet was found.
+        llblOpenHTMView.Tag = CurDir() & "\rptTitleIDByAuthor.html"
         stbDataViewer.Panels(0).Text = "Ready..."
     End Sub
 

@@ -43,7 +43,7 @@ Public Class DataViewerTests
         Using form As New clsfrmDataViewer
             OpenReport(form, file)
             Dim link As LinkLabel = Find(Of LinkLabel)(form, "llblOpenHTMView")
-            Assert.Equal(Path.Combine(Application.StartupPath, "rptTitleIDByAuthor.html"), Browsed(Sub() Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))))
+            Assert.Equal(Path.Combine(Environment.CurrentDirectory, "rptTitleIDByAuthor.html"), Browsed(Sub() Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))))
         End Using
     End Sub
 
