@@ -81,8 +81,7 @@ namespace WindowsApplication1
         public virtual string GetCustomizedCacheKey(CrystalDecisions.Shared.RequestContext request)
         {
             // Returning null means no custom cache key is supplied for any request.
-            string key = null;
-            return key;
+            return null;
         }
     }
 }
