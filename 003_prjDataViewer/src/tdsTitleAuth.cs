@@ -1,5 +1,3 @@
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -30,44 +28,44 @@ namespace prjDataViewer
         public tdsTitleAuth()
         {
             this.InitClass();
-            CollectionChangeEventHandler handler1 = new CollectionChangeEventHandler(this.SchemaChanged);
-            this.Tables.CollectionChanged += handler1;
-            this.Relations.CollectionChanged += handler1;
+            CollectionChangeEventHandler schemaChangedHandler = new CollectionChangeEventHandler(this.SchemaChanged);
+            this.Tables.CollectionChanged += schemaChangedHandler;
+            this.Relations.CollectionChanged += schemaChangedHandler;
         }
         protected tdsTitleAuth(SerializationInfo info, StreamingContext context) : base()
         {
-            CollectionChangeEventHandler handler1;
+            CollectionChangeEventHandler schemaChangedHandler;
             // The schema travels as a string under the "XmlSchema" key. A null value means no
             // schema was stored, and the default layout from InitClass is built instead.
-            string fromObject = StringType.FromObject(info.GetValue("XmlSchema", typeof(string)));
-            if (fromObject != null)
+            string strSchema = ((string)(info.GetValue("XmlSchema", typeof(string))));
+            if (strSchema != null)
             {
-                DataSet set1 = new DataSet();
-                XmlTextReader schemaReader = new XmlTextReader(new StringReader(fromObject));
+                DataSet ds = new DataSet();
+                XmlTextReader schemaReader = new XmlTextReader(new StringReader(strSchema));
                 // DTD processing is refused, so a schema string that carries a DOCTYPE throws on
                 // read instead of being expanded.
                 schemaReader.DtdProcessing = DtdProcessing.Prohibit;
-                set1.ReadXmlSchema(schemaReader);
+                ds.ReadXmlSchema(schemaReader);
                 // Only tables with exactly these names are rebuilt as typed tables. Any other
                 // table in the schema is still added as a plain DataTable by the Merge below.
-                if (set1.Tables["authors"] != null)
+                if (ds.Tables["authors"] != null)
                 {
-                    base.Tables.Add(new authorsDataTable(set1.Tables["authors"]));
+                    base.Tables.Add(new authorsDataTable(ds.Tables["authors"]));
                 }
-                if (set1.Tables["titleauthor"] != null)
+                if (ds.Tables["titleauthor"] != null)
                 {
-                    base.Tables.Add(new titleauthorDataTable(set1.Tables["titleauthor"]));
+                    base.Tables.Add(new titleauthorDataTable(ds.Tables["titleauthor"]));
                 }
-                this.DataSetName = set1.DataSetName;
-                this.Prefix = set1.Prefix;
-                this.Namespace = set1.Namespace;
-                this.Locale = set1.Locale;
-                this.CaseSensitive = set1.CaseSensitive;
-                this.EnforceConstraints = set1.EnforceConstraints;
+                this.DataSetName = ds.DataSetName;
+                this.Prefix = ds.Prefix;
+                this.Namespace = ds.Namespace;
+                this.Locale = ds.Locale;
+                this.CaseSensitive = ds.CaseSensitive;
+                this.EnforceConstraints = ds.EnforceConstraints;
                 // Merge runs after the typed tables exist, so the schema's columns and relations
                 // land on those typed tables. MissingSchemaAction.Add brings in any columns or
                 // tables they lack.
-                this.Merge(set1, false, MissingSchemaAction.Add);
+                this.Merge(ds, false, MissingSchemaAction.Add);
                 // Rebinds the cached table, column and relation fields to what the merge produced.
                 // Without it the typed properties stay null.
                 this.InitVars();
@@ -81,9 +79,9 @@ namespace prjDataViewer
             this.GetSerializationData(info, context);
             // The handlers are attached last, so the table and relation adds above never reach
             // SchemaChanged.
-            handler1 = new CollectionChangeEventHandler(this.SchemaChanged);
-            base.Tables.CollectionChanged += handler1;
-            base.Relations.CollectionChanged += handler1;
+            schemaChangedHandler = new CollectionChangeEventHandler(this.SchemaChanged);
+            base.Tables.CollectionChanged += schemaChangedHandler;
+            base.Relations.CollectionChanged += schemaChangedHandler;
         }
         [BrowsableAttribute(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public authorsDataTable authors
@@ -105,9 +103,9 @@ namespace prjDataViewer
         {
             // The base clone copies the schema, not the cached fields, so InitVars must point them
             // at the clone's own tables and relation.
-            tdsTitleAuth auth1 = ((tdsTitleAuth)(base.Clone()));
-            auth1.InitVars();
-            return auth1;
+            tdsTitleAuth cln = ((tdsTitleAuth)(base.Clone()));
+            cln.InitVars();
+            return cln;
         }
         /// <summary>
         /// Returns false so the tables are not written out as separate designer content. The schema
@@ -130,38 +128,36 @@ namespace prjDataViewer
             // Reset drops the current tables and relations first, so the tables read below do not
             // collide by name with existing ones.
             this.Reset();
-            DataSet set1 = new DataSet();
+            DataSet ds = new DataSet();
             // The XML is read into a plain data set first, and its tables are then rewrapped as
             // typed tables under the same names.
-            set1.ReadXml(reader);
-            if (set1.Tables["authors"] != null)
+            ds.ReadXml(reader);
+            if (ds.Tables["authors"] != null)
             {
-                base.Tables.Add(new authorsDataTable(set1.Tables["authors"]));
+                base.Tables.Add(new authorsDataTable(ds.Tables["authors"]));
             }
-            if (set1.Tables["titleauthor"] != null)
+            if (ds.Tables["titleauthor"] != null)
             {
-                base.Tables.Add(new titleauthorDataTable(set1.Tables["titleauthor"]));
+                base.Tables.Add(new titleauthorDataTable(ds.Tables["titleauthor"]));
             }
-            this.DataSetName = set1.DataSetName;
-            this.Prefix = set1.Prefix;
-            this.Namespace = set1.Namespace;
-            this.Locale = set1.Locale;
-            this.CaseSensitive = set1.CaseSensitive;
-            this.EnforceConstraints = set1.EnforceConstraints;
-            this.Merge(set1, false, MissingSchemaAction.Add);
+            this.DataSetName = ds.DataSetName;
+            this.Prefix = ds.Prefix;
+            this.Namespace = ds.Namespace;
+            this.Locale = ds.Locale;
+            this.CaseSensitive = ds.CaseSensitive;
+            this.EnforceConstraints = ds.EnforceConstraints;
+            this.Merge(ds, false, MissingSchemaAction.Add);
             this.InitVars();
         }
         protected override XmlSchema GetSchemaSerializable()
         {
-            XmlSchema schema1;
-            MemoryStream stream1 = new MemoryStream();
+            MemoryStream stream = new MemoryStream();
             // The schema is written to memory and read back as an XmlSchema object.
-            this.WriteXmlSchema(new XmlTextWriter(stream1, null));
+            this.WriteXmlSchema(new XmlTextWriter(stream, null));
             // The stream must be rewound to the start, or the reader would begin at the end of the
             // written schema and find nothing to read.
-            stream1.Position = 0L;
-            schema1 = XmlSchema.Read(new XmlTextReader(stream1), null);
-            return schema1;
+            stream.Position = 0L;
+            return XmlSchema.Read(new XmlTextReader(stream), null);
         }
         /// <summary>
         /// Rebinds every cached field by name. A table or relation that is absent leaves its field
@@ -185,7 +181,7 @@ namespace prjDataViewer
         }
         private void InitClass()
         {
-            ForeignKeyConstraint constraint1;
+            ForeignKeyConstraint fkc;
             this.DataSetName = "tdsTitleAuth";
             this.Prefix = "";
             this.Namespace = "";
@@ -202,18 +198,18 @@ namespace prjDataViewer
             base.Tables.Add(this.tabletitleauthor);
             // The foreign key sits on the child table. A titleauthor row whose au_id matches no
             // author is rejected while constraints are enforced.
-            constraint1 = new ForeignKeyConstraint("author_titleauthor", new DataColumn[] {
+            fkc = new ForeignKeyConstraint("author_titleauthor", new DataColumn[] {
                         this.tableauthors.au_idColumn}, new DataColumn[] {
                         this.tabletitleauthor.au_idColumn});
-            this.tabletitleauthor.Constraints.Add(constraint1);
+            this.tabletitleauthor.Constraints.Add(fkc);
             // AcceptChanges and RejectChanges on an author row are not passed on to its
             // titleauthor rows.
-            constraint1.AcceptRejectRule = AcceptRejectRule.None;
+            fkc.AcceptRejectRule = AcceptRejectRule.None;
             // Deleting an author also deletes every titleauthor row with the same au_id.
-            constraint1.DeleteRule = Rule.Cascade;
+            fkc.DeleteRule = Rule.Cascade;
             // Changing an author's au_id rewrites au_id in its titleauthor rows, keeping the link
             // intact.
-            constraint1.UpdateRule = Rule.Cascade;
+            fkc.UpdateRule = Rule.Cascade;
             // The last argument, false, stops a second constraint from being created, because the
             // foreign key above already exists under this name.
             this.relationauthor_titleauthor = new DataRelation("author_titleauthor", new DataColumn[] {
@@ -354,11 +350,11 @@ namespace prjDataViewer
                 {
                     this.CaseSensitive = table.CaseSensitive;
                 }
-                if ((StringType.StrCmp(table.Locale.ToString(), table.DataSet.Locale.ToString(), false) != 0))
+                if ((table.Locale.ToString() != table.DataSet.Locale.ToString()))
                 {
                     this.Locale = table.Locale;
                 }
-                if ((StringType.StrCmp(table.Namespace, table.DataSet.Namespace, false) != 0))
+                if ((table.Namespace != table.DataSet.Namespace))
                 {
                     this.Namespace = table.Namespace;
                 }
@@ -639,7 +635,7 @@ namespace prjDataViewer
                     {
                         // A DBNull value fails the string conversion. That failure is rethrown as
                         // StrongTypingException, so callers check Isau_idNull before reading.
-                        return StringType.FromObject(this[this.tableauthors.au_idColumn]);
+                        return ((string)(this[this.tableauthors.au_idColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -658,7 +654,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tableauthors.au_lnameColumn]);
+                        return ((string)(this[this.tableauthors.au_lnameColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -677,7 +673,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tableauthors.au_fnameColumn]);
+                        return ((string)(this[this.tableauthors.au_fnameColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -696,7 +692,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tableauthors.phoneColumn]);
+                        return ((string)(this[this.tableauthors.phoneColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -715,7 +711,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tableauthors.addressColumn]);
+                        return ((string)(this[this.tableauthors.addressColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -734,7 +730,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tableauthors.cityColumn]);
+                        return ((string)(this[this.tableauthors.cityColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -753,7 +749,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tableauthors.stateColumn]);
+                        return ((string)(this[this.tableauthors.stateColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -772,7 +768,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tableauthors.zipColumn]);
+                        return ((string)(this[this.tableauthors.zipColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -793,7 +789,7 @@ namespace prjDataViewer
                     {
                         // A DBNull contract value fails the boolean conversion and surfaces as
                         // StrongTypingException, so call IscontractNull first.
-                        return BooleanType.FromObject(this[this.tableauthors.contractColumn]);
+                        return ((bool)(this[this.tableauthors.contractColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -1033,11 +1029,11 @@ namespace prjDataViewer
                 {
                     this.CaseSensitive = table.CaseSensitive;
                 }
-                if ((StringType.StrCmp(table.Locale.ToString(), table.DataSet.Locale.ToString(), false) != 0))
+                if ((table.Locale.ToString() != table.DataSet.Locale.ToString()))
                 {
                     this.Locale = table.Locale;
                 }
-                if ((StringType.StrCmp(table.Namespace, table.DataSet.Namespace, false) != 0))
+                if ((table.Namespace != table.DataSet.Namespace))
                 {
                     this.Namespace = table.Namespace;
                 }
@@ -1216,7 +1212,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tabletitleauthor.au_idColumn]);
+                        return ((string)(this[this.tabletitleauthor.au_idColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -1235,7 +1231,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tabletitleauthor.title_idColumn]);
+                        return ((string)(this[this.tabletitleauthor.title_idColumn]));
                     }
                     catch (InvalidCastException e)
                     {
@@ -1254,7 +1250,7 @@ namespace prjDataViewer
                 {
                     try
                     {
-                        return StringType.FromObject(this[this.tabletitleauthor.titleColumn]);
+                        return ((string)(this[this.tabletitleauthor.titleColumn]));
                     }
                     catch (InvalidCastException e)
                     {
