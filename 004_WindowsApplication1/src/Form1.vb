@@ -33,8 +33,6 @@ Public Class Form1
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         LinkLabel1.Links(LinkLabel1.Links.IndexOf(e.Link)).Visited = True
-        Dim Adobe As New System.Diagnostics.Process
-        Adobe.EnableRaisingEvents = False
         System.Diagnostics.Process.Start("IExplore.exe", "http://www.renbetra.com")
     End Sub
 
