@@ -22,10 +22,10 @@ namespace VBIDE
 		/// </summary>
 		public void Finalize()
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
-				if ((object)m__dispReferencesEventsCP != null)
+				if (m__dispReferencesEventsCP != null)
 				{
 					foreach (_dispReferencesEvents_SinkHelper sinkHelper in m_a_dispReferencesEventsHelpers)
 					{
@@ -37,7 +37,7 @@ namespace VBIDE
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 	}
@@ -56,10 +56,10 @@ namespace VBIDE
 		/// </summary>
 		public void Finalize()
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
-				if ((object)m__dispCommandBarControlEventsCP != null)
+				if (m__dispCommandBarControlEventsCP != null)
 				{
 					foreach (_dispCommandBarControlEvents_SinkHelper sinkHelper in m_a_dispCommandBarControlEventsHelpers)
 					{
@@ -71,7 +71,7 @@ namespace VBIDE
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 	}
@@ -96,10 +96,10 @@ namespace VBIDE
 		/// </summary>
 		public void Finalize()
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
-				if ((object)m__dispReferences_EventsCP != null)
+				if (m__dispReferences_EventsCP != null)
 				{
 					foreach (_dispReferences_Events_SinkHelper sinkHelper in m_a_dispReferences_EventsHelpers)
 					{
@@ -111,7 +111,7 @@ namespace VBIDE
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 	}

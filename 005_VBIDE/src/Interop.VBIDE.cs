@@ -31,7 +31,7 @@ namespace VBIDE
         {
             // A null delegate means this sink was made for the other event. The call does nothing
             // instead of throwing.
-            if ((object)m_ItemRemovedDelegate != null)
+            if (m_ItemRemovedDelegate != null)
             {
                 m_ItemRemovedDelegate(a);
             }
@@ -39,7 +39,7 @@ namespace VBIDE
 
         public void ItemAdded(Reference a)
         {
-            if ((object)m_ItemAddedDelegate != null)
+            if (m_ItemAddedDelegate != null)
             {
                 m_ItemAddedDelegate(a);
             }
@@ -63,13 +63,13 @@ namespace VBIDE
 
         private void Init_dispReferencesEvents()
         {
-            System.Runtime.InteropServices.UCOMIConnectionPoint uCOMIConnectionPoint = null;
+            System.Runtime.InteropServices.UCOMIConnectionPoint connectionPoint = null;
             // This is the interface ID of the outgoing event interface passed to
             // FindConnectionPoint. It must match the source's connection point or no events
             // arrive.
-            Guid eventsGuid = new Guid(new byte[] { 24, 225, 2, 0, 0, 0, 0, 0, 192, 0, 0, 0, 0, 0, 0, 70 });
-            ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)(object)this).FindConnectionPoint(ref eventsGuid, out uCOMIConnectionPoint);
-            m__dispReferencesEventsCP = (System.Runtime.InteropServices.UCOMIConnectionPoint)(object)uCOMIConnectionPoint;
+            Guid eventsGuid = typeof(_dispReferencesEvents).GUID;
+            ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)this).FindConnectionPoint(ref eventsGuid, out connectionPoint);
+            m__dispReferencesEventsCP = connectionPoint;
             // A fresh list replaces any earlier one. Init is only reached when the connection
             // point field is null, so no live sinks are dropped.
             m_a_dispReferencesEventsHelpers = new System.Collections.ArrayList();
@@ -79,12 +79,12 @@ namespace VBIDE
         {
             // All add and remove calls lock on this instance. They serialise on the same lock as
             // any outside code that also locks on this object.
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
                 // The connection point and helper list are created lazily, on the first add after
                 // construction or after the last handler was removed.
-                if ((object)m__dispReferencesEventsCP == null)
+                if (m__dispReferencesEventsCP == null)
                 {
                     Init_dispReferencesEvents();
                 }
@@ -102,13 +102,13 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public override void remove_ItemRemoved(_dispReferencesEvents_ItemRemovedEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
                 // This reads Count from the helper list, which is only created by Init. A remove
@@ -125,7 +125,7 @@ namespace VBIDE
                         // instances wrapping the same method on the same object therefore match.
                         // Only the first match is removed, so a handler added twice needs two
                         // removes.
-                        if (dispReferencesEvents_SinkHelper.m_ItemRemovedDelegate != null && (((System.Delegate)dispReferencesEvents_SinkHelper.m_ItemRemovedDelegate).Equals((object)a) ? 1 : 0) != 0)
+                        if (dispReferencesEvents_SinkHelper.m_ItemRemovedDelegate != null && dispReferencesEvents_SinkHelper.m_ItemRemovedDelegate.Equals(a))
                         {
                             // Removing from the list before calling Unadvise means that if
                             // Unadvise throws, the helper is already gone from the list. Its
@@ -152,16 +152,16 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public override void add_ItemAdded(_dispReferencesEvents_ItemAddedEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
-                if ((object)m__dispReferencesEventsCP == null)
+                if (m__dispReferencesEventsCP == null)
                 {
                     Init_dispReferencesEvents();
                 }
@@ -174,13 +174,13 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public override void remove_ItemAdded(_dispReferencesEvents_ItemAddedEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
                 // This is the same null-list hazard as the other remove methods. It throws if no
@@ -196,7 +196,7 @@ namespace VBIDE
                 do
                 {
                     _dispReferencesEvents_SinkHelper dispReferencesEvents_SinkHelper = (_dispReferencesEvents_SinkHelper)m_a_dispReferencesEventsHelpers[num];
-                    if (dispReferencesEvents_SinkHelper.m_ItemAddedDelegate != null && (((System.Delegate)dispReferencesEvents_SinkHelper.m_ItemAddedDelegate).Equals((object)a) ? 1 : 0) != 0)
+                    if (dispReferencesEvents_SinkHelper.m_ItemAddedDelegate != null && dispReferencesEvents_SinkHelper.m_ItemAddedDelegate.Equals(a))
                     {
                         m_a_dispReferencesEventsHelpers.RemoveAt(num);
                         m__dispReferencesEventsCP.Unadvise(dispReferencesEvents_SinkHelper.m_dwCookie);
@@ -216,7 +216,7 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
@@ -227,7 +227,7 @@ namespace VBIDE
         public virtual void Dispose()
         {
             Finalize();
-            System.GC.SuppressFinalize((object)this);
+            System.GC.SuppressFinalize(this);
         }
     }
 
@@ -244,7 +244,7 @@ namespace VBIDE
 
         public void Click(object a, ref bool b, ref bool c)
         {
-            if ((object)m_ClickDelegate != null)
+            if (m_ClickDelegate != null)
             {
                 // Only the last writes made by the handler reach the caller. A later handler on a
                 // separate sink gets its own call.
@@ -269,20 +269,20 @@ namespace VBIDE
 
         private void Init_dispCommandBarControlEvents()
         {
-            System.Runtime.InteropServices.UCOMIConnectionPoint uCOMIConnectionPoint = null;
+            System.Runtime.InteropServices.UCOMIConnectionPoint connectionPoint = null;
             // This is the event interface ID for the Click connection point.
-            Guid eventsGuid = new Guid(new byte[] { 49, 225, 2, 0, 0, 0, 0, 0, 192, 0, 0, 0, 0, 0, 0, 70 });
-            ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)(object)this).FindConnectionPoint(ref eventsGuid, out uCOMIConnectionPoint);
-            m__dispCommandBarControlEventsCP = (System.Runtime.InteropServices.UCOMIConnectionPoint)(object)uCOMIConnectionPoint;
+            Guid eventsGuid = typeof(_dispCommandBarControlEvents).GUID;
+            ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)this).FindConnectionPoint(ref eventsGuid, out connectionPoint);
+            m__dispCommandBarControlEventsCP = connectionPoint;
             m_a_dispCommandBarControlEventsHelpers = new System.Collections.ArrayList();
         }
 
         public override void add_Click(_dispCommandBarControlEvents_ClickEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
-                if ((object)m__dispCommandBarControlEventsCP == null)
+                if (m__dispCommandBarControlEventsCP == null)
                 {
                     Init_dispCommandBarControlEvents();
                 }
@@ -295,13 +295,13 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public override void remove_Click(_dispCommandBarControlEvents_ClickEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
                 // This throws if no Click handler is attached, because the list is only created on
@@ -313,7 +313,7 @@ namespace VBIDE
                     do
                     {
                         _dispCommandBarControlEvents_SinkHelper dispCommandBarControlEvents_SinkHelper = (_dispCommandBarControlEvents_SinkHelper)m_a_dispCommandBarControlEventsHelpers[num];
-                        if (dispCommandBarControlEvents_SinkHelper.m_ClickDelegate != null && (((System.Delegate)dispCommandBarControlEvents_SinkHelper.m_ClickDelegate).Equals((object)a) ? 1 : 0) != 0)
+                        if (dispCommandBarControlEvents_SinkHelper.m_ClickDelegate != null && dispCommandBarControlEvents_SinkHelper.m_ClickDelegate.Equals(a))
                         {
                             m_a_dispCommandBarControlEventsHelpers.RemoveAt(num);
                             m__dispCommandBarControlEventsCP.Unadvise(dispCommandBarControlEvents_SinkHelper.m_dwCookie);
@@ -333,14 +333,14 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public virtual void Dispose()
         {
             Finalize();
-            System.GC.SuppressFinalize((object)this);
+            System.GC.SuppressFinalize(this);
         }
     }
 
@@ -355,7 +355,7 @@ namespace VBIDE
 
         public void ItemRemoved(Reference a)
         {
-            if ((object)m_ItemRemovedDelegate != null)
+            if (m_ItemRemovedDelegate != null)
             {
                 m_ItemRemovedDelegate(a);
             }
@@ -363,7 +363,7 @@ namespace VBIDE
 
         public void ItemAdded(Reference a)
         {
-            if ((object)m_ItemAddedDelegate != null)
+            if (m_ItemAddedDelegate != null)
             {
                 m_ItemAddedDelegate(a);
             }
@@ -387,21 +387,21 @@ namespace VBIDE
 
         private void Init_dispReferences_Events()
         {
-            System.Runtime.InteropServices.UCOMIConnectionPoint uCOMIConnectionPoint = null;
+            System.Runtime.InteropServices.UCOMIConnectionPoint connectionPoint = null;
             // This is the interface ID for this class's event connection point. It differs from
             // the one ReferencesEvents uses.
-            Guid eventsGuid = new Guid(new byte[] { 4, 56, 222, 205, 100, 32, 207, 17, 134, 127, 0, 170, 0, 95, 243, 74 });
-            ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)(object)this).FindConnectionPoint(ref eventsGuid, out uCOMIConnectionPoint);
-            m__dispReferences_EventsCP = (System.Runtime.InteropServices.UCOMIConnectionPoint)(object)uCOMIConnectionPoint;
+            Guid eventsGuid = typeof(_dispReferences_Events).GUID;
+            ((System.Runtime.InteropServices.UCOMIConnectionPointContainer)this).FindConnectionPoint(ref eventsGuid, out connectionPoint);
+            m__dispReferences_EventsCP = connectionPoint;
             m_a_dispReferences_EventsHelpers = new System.Collections.ArrayList();
         }
 
         public override void add_ItemRemoved(_dispReferences_Events_ItemRemovedEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
-                if ((object)m__dispReferences_EventsCP == null)
+                if (m__dispReferences_EventsCP == null)
                 {
                     Init_dispReferences_Events();
                 }
@@ -414,13 +414,13 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public override void remove_ItemRemoved(_dispReferences_Events_ItemRemovedEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
                 // This throws if the list is null, that is, before any add or after the last
@@ -432,7 +432,7 @@ namespace VBIDE
                     do
                     {
                         _dispReferences_Events_SinkHelper dispReferences_Events_SinkHelper = (_dispReferences_Events_SinkHelper)m_a_dispReferences_EventsHelpers[num];
-                        if (dispReferences_Events_SinkHelper.m_ItemRemovedDelegate != null && (((System.Delegate)dispReferences_Events_SinkHelper.m_ItemRemovedDelegate).Equals((object)a) ? 1 : 0) != 0)
+                        if (dispReferences_Events_SinkHelper.m_ItemRemovedDelegate != null && dispReferences_Events_SinkHelper.m_ItemRemovedDelegate.Equals(a))
                         {
                             m_a_dispReferences_EventsHelpers.RemoveAt(num);
                             m__dispReferences_EventsCP.Unadvise(dispReferences_Events_SinkHelper.m_dwCookie);
@@ -450,16 +450,16 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public override void add_ItemAdded(_dispReferences_Events_ItemAddedEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
-                if ((object)m__dispReferences_EventsCP == null)
+                if (m__dispReferences_EventsCP == null)
                 {
                     Init_dispReferences_Events();
                 }
@@ -472,13 +472,13 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public override void remove_ItemAdded(_dispReferences_Events_ItemAddedEventHandler a)
         {
-            System.Threading.Monitor.Enter((object)this);
+            System.Threading.Monitor.Enter(this);
             try
             {
                 int count = m_a_dispReferences_EventsHelpers.Count;
@@ -490,7 +490,7 @@ namespace VBIDE
                 do
                 {
                     _dispReferences_Events_SinkHelper dispReferences_Events_SinkHelper = (_dispReferences_Events_SinkHelper)m_a_dispReferences_EventsHelpers[num];
-                    if (dispReferences_Events_SinkHelper.m_ItemAddedDelegate != null && (((System.Delegate)dispReferences_Events_SinkHelper.m_ItemAddedDelegate).Equals((object)a) ? 1 : 0) != 0)
+                    if (dispReferences_Events_SinkHelper.m_ItemAddedDelegate != null && dispReferences_Events_SinkHelper.m_ItemAddedDelegate.Equals(a))
                     {
                         m_a_dispReferences_EventsHelpers.RemoveAt(num);
                         m__dispReferences_EventsCP.Unadvise(dispReferences_Events_SinkHelper.m_dwCookie);
@@ -509,14 +509,14 @@ namespace VBIDE
             }
             finally
             {
-                System.Threading.Monitor.Exit((object)this);
+                System.Threading.Monitor.Exit(this);
             }
         }
 
         public virtual void Dispose()
         {
             Finalize();
-            System.GC.SuppressFinalize((object)this);
+            System.GC.SuppressFinalize(this);
         }
     }
 
