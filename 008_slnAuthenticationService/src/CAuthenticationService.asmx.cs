@@ -47,7 +47,7 @@ namespace slnAuthenticationService
 			instOleDBConnection = new System.Data.OleDb.OleDbConnection(strConnectionString);
 			string strAuthentication="SELECT login_id, password from login_details where login_id= ? ";
 			OleDbCommand instOleDBCommand=new OleDbCommand(strAuthentication,instOleDBConnection);
-			instOleDBCommand.Parameters.Add("login_id",(object)strLoginID.Trim());
+			instOleDBCommand.Parameters.Add("login_id",strLoginID.Trim());
 			instOleDBConnection.Open();
 			OleDbDataReader instOleDBDataReader=null;
 			try

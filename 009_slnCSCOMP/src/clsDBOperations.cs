@@ -211,26 +211,26 @@ namespace slnCS_COMP
 
 				string strSQL = "UPDATE authors SET au_lname = ?, au_fname = ?, address = ?, city = ?, state = ?, zip = ?, phone = ?, contract = ? WHERE au_id = ?";
 
-				OleDbCommand cmdAddAuthor = new OleDbCommand (strSQL, connPubs) ;
+				OleDbCommand cmdUpdateAuthor = new OleDbCommand (strSQL, connPubs) ;
 				// These must follow the SET order of the statement above, since each ? takes the
 				// next parameter in sequence.
-				cmdAddAuthor.Parameters.AddWithValue ("@au_lname", strLName ?? string.Empty) ;
-				cmdAddAuthor.Parameters.AddWithValue ("@au_fname", strFName ?? string.Empty) ;
-				cmdAddAuthor.Parameters.AddWithValue ("@address", strAddress ?? string.Empty) ;
-				cmdAddAuthor.Parameters.AddWithValue ("@city", strCity ?? string.Empty) ;
-				cmdAddAuthor.Parameters.AddWithValue ("@state", strState ?? string.Empty) ;
-				cmdAddAuthor.Parameters.AddWithValue ("@zip", strZip ?? string.Empty) ;
-				cmdAddAuthor.Parameters.AddWithValue ("@phone", strPhone ?? string.Empty) ;
-				cmdAddAuthor.Parameters.AddWithValue ("@contract", nContract) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@au_lname", strLName ?? string.Empty) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@au_fname", strFName ?? string.Empty) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@address", strAddress ?? string.Empty) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@city", strCity ?? string.Empty) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@state", strState ?? string.Empty) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@zip", strZip ?? string.Empty) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@phone", strPhone ?? string.Empty) ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@contract", nContract) ;
 				// OleDb ignores parameter names and binds by position, so the ID is added last to
 				// match the final ? in the WHERE clause. Moving this line shifts every value into
 				// the wrong column.
-				cmdAddAuthor.Parameters.AddWithValue ("@au_id", strAuthorID ?? string.Empty) ;
-				dataAdapter.UpdateCommand = cmdAddAuthor ;
+				cmdUpdateAuthor.Parameters.AddWithValue ("@au_id", strAuthorID ?? string.Empty) ;
+				dataAdapter.UpdateCommand = cmdUpdateAuthor ;
 
 				int nrows = dataAdapter.UpdateCommand.ExecuteNonQuery () ;
 				
-				cmdAddAuthor.Dispose () ;
+				cmdUpdateAuthor.Dispose () ;
 				connPubs.Close () ;
 				dataAdapter.Dispose () ;
 
