@@ -47,7 +47,7 @@ Public Class wfrmAuthorModify
         If Not IsPostBack Then
 
 
-            prcEnableControls(0) ' 0 = initialize page
+            prcEnableControls(enCommandType.INIT)
             initializeDataSetAndDDL()
             'Checking if page was reached via wfrmLogin
             If (Me.Request.UrlReferrer Is Nothing) Then
@@ -64,7 +64,7 @@ Public Class wfrmAuthorModify
 
         Select Case intCommand
 
-            Case 0, 2, 3 '-- enable ddlAuthors, disable id,,lname ,fname, etc
+            Case enCommandType.INIT, enCommandType.SAVE, enCommandType.CANCEL '-- enable ddlAuthors, disable id,,lname ,fname, etc
 
                 ddlAuthors.Enabled = True
                 txtID.Enabled = False
@@ -80,7 +80,7 @@ Public Class wfrmAuthorModify
                 btnSave.Enabled = False
                 btnModify.Enabled = True
 
-            Case 1 '-- disable ddlAuthors, enable id,,lname ,fname, etc
+            Case enCommandType.MODIFY '-- disable ddlAuthors, enable id,,lname ,fname, etc
 
                 ddlAuthors.Enabled = False
                 txtID.Enabled = False
@@ -99,7 +99,7 @@ Public Class wfrmAuthorModify
 
         End Select
 
-        If intCommand = 2 Then
+        If intCommand = enCommandType.SAVE Then
             lblOut.Visible = True
         Else
             lblOut.Visible = False
@@ -111,7 +111,7 @@ Public Class wfrmAuthorModify
     Private Sub initializeDataSetAndDDL()
 
         Dim dr As System.Data.DataRow
-        Dim x, intIndex, intCount As Integer
+        Dim intCount As Integer
 
 
         'Connection string
@@ -202,7 +202,7 @@ Public Class wfrmAuthorModify
 
     Private Sub btnModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnModify.Click
 
-        prcEnableControls(1)
+        prcEnableControls(enCommandType.MODIFY)
 
 
     End Sub
@@ -274,7 +274,7 @@ Public Class wfrmAuthorModify
 
                 '-- load data and displayed values again to reflect changes
                 initializeDataSetAndDDL()
-                prcEnableControls(2)
+                prcEnableControls(enCommandType.SAVE)
 
             Catch ex As System.Exception
 
@@ -291,7 +291,7 @@ Public Class wfrmAuthorModify
 
         ' reload all the widgets to reflect original data before modification
         prcHandleDDLChange()
-        prcEnableControls(3)
+        prcEnableControls(enCommandType.CANCEL)
 
     End Sub
 
