@@ -12,7 +12,7 @@ Partial Public Class frmTitleByAuthor
         Dim strConnectTitle As String
         Dim instConnection As System.Data.OleDb.OleDbConnection
         Dim instAdapter As System.Data.OleDb.OleDbDataAdapter
-        Dim MinsRow As DataRow, childRow As DataRow, lvitem() As String, lvitem1() As String, minsRows() As DataRow
+        Dim authorRow As DataRow, childRow As DataRow, lvitem() As String, lvitem1() As String, childRows() As DataRow
 
         lvReport.Items.Clear()
         strConnectTitle = System.Configuration.ConfigurationSettings.AppSettings("TitleByAuthorConnectionString")
@@ -35,12 +35,12 @@ Partial Public Class frmTitleByAuthor
             instDataSet.Relations.Add("author_titleauthor", _
                 instDataSet.Tables("authors").Columns("au_id"), _
                 instDataSet.Tables("titleauthor").Columns("au_id")).Nested = True
-            For Each MinsRow In instDataSet.Tables("authors").Rows
-                lvitem = New String() {MinsRow.Item("au_ID"), _
-                    MinsRow.Item("au_fname") & ", " & MinsRow.Item("au_lname")}
+            For Each authorRow In instDataSet.Tables("authors").Rows
+                lvitem = New String() {authorRow.Item("au_ID"), _
+                    authorRow.Item("au_fname") & ", " & authorRow.Item("au_lname")}
                 lvReport.Items.Add(New ListViewItem(lvitem))
-                minsRows = MinsRow.GetChildRows(instDataSet.Relations.Item("author_titleauthor"))
-                For Each childRow In minsRows
+                childRows = authorRow.GetChildRows(instDataSet.Relations.Item("author_titleauthor"))
+                For Each childRow In childRows
                     ' The blank author columns make a title row read as belonging to the author
                     ' line above. An author without titles gets no rows here.
                     lvitem1 = New String() {"", "", childRow.Item("title_ID"), childRow.Item("title")}
